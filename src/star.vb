@@ -227,15 +227,15 @@ Public Class star
             hot = False
         End If
 
-        ' With BLADEON.src the Alt+Ctrl detector stays stopped and bladecon locks the menu. Both
-        ' branches leave b1 off here.
+        ' With BLADEON.src the Alt+Ctrl detector stays stopped, bladecon locks the menu and b1
+        ' starts polling here. Otherwise b1 stays off until Keystrike is switched on.
         If System.IO.File.Exists(App_Path() & "Blade\BLADEON.src") Then
             blade = True
 
             bladecon = True
             detector.Enabled = False
 
-            b1.Enabled = False
+            b1.Enabled = True
         Else
             blade = False
             bladecon = False
