@@ -246,9 +246,10 @@ Public Class star
 
     End Sub
     ''' <summary>
-    ''' Returns the text after the last backslash: "C:\app\Hotkey\HK1\mail.txt" gives "mail.txt". A
-    ''' path without a backslash comes back with its first character dropped, and an empty path
-    ''' gives "". The result names the matching file in the PASS folder.
+    ''' Returns the text after the last backslash: "C:\app\Hotkey\HK1\mail.txt" gives "mail.txt". Mono
+    ''' lists files with forward slashes, which count as backslashes here. A path without either
+    ''' comes back with its first character dropped, and an empty path gives "". The result names
+    ''' the matching file in the PASS folder.
     ''' </summary>
     Public Function namain(ByVal path As String)
 
@@ -256,7 +257,7 @@ Public Class star
         Dim a As String
         Dim nama As String
         k = 0
-        a = path
+        a = Replace(path, "/", "\")
         Do
             nama = Mid(a, 2)
             k = InStr(nama, "\")
@@ -400,8 +401,7 @@ Public Class star
         If Not System.IO.Directory.Exists(App_Path() & "Hotkey\HK3") Then
             System.IO.Directory.CreateDirectory(App_Path() & "Hotkey\HK3")
         End If
-        ' Windows compares folder names without regard to case, so the "HOTKEY\PASS\" lookups in
-        ' Timer3 reach this folder.
+        ' Timer3 looks up the Dual Hotkey passwords in this folder.
         If Not System.IO.Directory.Exists(App_Path() & "Hotkey\PASS") Then
             System.IO.Directory.CreateDirectory(App_Path() & "Hotkey\PASS")
         End If
@@ -467,10 +467,10 @@ Public Class star
 
                         If Not hot Then
                             If System.IO.File.Exists(how) Or System.IO.Directory.Exists(how) Or InStr(how, "www.") And InStr(how, ".com") Then
-                                ' If a file named after the row exists in HOTKEY\PASS, the launch
+                                ' If a file named after the row exists in Hotkey\PASS, the launch
                                 ' goes through the pass form, which receives that file's text and
                                 ' the target. Otherwise the target starts directly.
-                                pal = App_Path() & "HOTKEY\PASS\" & nama.Items(z)
+                                pal = App_Path() & "Hotkey\PASS\" & nama.Items(z)
 
                                 ' Polling stops until aspam1 ticks after its default 100 ms and
                                 ' turns Timer3 back on.
@@ -504,7 +504,7 @@ Public Class star
 
                         If Not hot Then
                             If System.IO.File.Exists(how) Or System.IO.Directory.Exists(how) Or InStr(how, "www.") And InStr(how, ".com") Then
-                                pal = App_Path() & "HOTKEY\PASS\" & nama.Items(z)
+                                pal = App_Path() & "Hotkey\PASS\" & nama.Items(z)
 
 
                                 If Not System.IO.File.Exists(pal) Then
