@@ -28,12 +28,15 @@ Partial Class opsi
         Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.DualHotkeyToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ActivateDeactiveToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.KeystrikeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ActivateDeactivateToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.ListBox1 = New System.Windows.Forms.ListBox()
         Me.ContextMenuStrip1.SuspendLayout()
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
@@ -46,9 +49,9 @@ Partial Class opsi
         '
         'ContextMenuStrip1
         '
-        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem2, Me.ToolStripMenuItem3})
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripMenuItem2, Me.ToolStripMenuItem3, Me.ExitToolStripMenuItem})
         Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
-        Me.ContextMenuStrip1.Size = New System.Drawing.Size(200, 48)
+        Me.ContextMenuStrip1.Size = New System.Drawing.Size(200, 70)
         '
         'ToolStripMenuItem2
         '
@@ -61,6 +64,12 @@ Partial Class opsi
         Me.ToolStripMenuItem3.Name = "ToolStripMenuItem3"
         Me.ToolStripMenuItem3.Size = New System.Drawing.Size(199, 22)
         Me.ToolStripMenuItem3.Text = "Activate Keystrike"
+        '
+        'ExitToolStripMenuItem
+        '
+        Me.ExitToolStripMenuItem.Name = "ExitToolStripMenuItem"
+        Me.ExitToolStripMenuItem.Size = New System.Drawing.Size(199, 22)
+        Me.ExitToolStripMenuItem.Text = "Exit"
         '
         'MenuStrip1
         '
@@ -101,11 +110,29 @@ Partial Class opsi
         '
         Me.Timer2.Interval = 1
         '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(12, 32)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(260, 18)
+        Me.Label1.TabIndex = 1
+        Me.Label1.Text = "Loaded Dual Hotkeys"
+        '
+        'ListBox1
+        '
+        Me.ListBox1.FormattingEnabled = True
+        Me.ListBox1.Location = New System.Drawing.Point(12, 53)
+        Me.ListBox1.Name = "ListBox1"
+        Me.ListBox1.Size = New System.Drawing.Size(260, 199)
+        Me.ListBox1.TabIndex = 2
+        '
         'opsi
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(284, 261)
+        Me.Controls.Add(Me.ListBox1)
+        Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.MenuStrip1)
         Me.MainMenuStrip = Me.MenuStrip1
         Me.Name = "opsi"
@@ -128,4 +155,7 @@ Partial Class opsi
     Friend WithEvents KeystrikeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ActivateDeactivateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
 End Class
