@@ -1,0 +1,167 @@
+''' <summary>
+''' The jobs through the real program, started as the README starts it.
+''' </summary>
+Public Class ProgramTests
+
+    <Fact>
+    Public Sub Start_HidesStarAndShowsStartupThenBothStatusTips()
+        Using app As New App()
+            Directory.CreateDirectory(app.Dir & "Hotkey")
+            app.Start()
+            Assert.True(App.Within(2, Function() app.Window("^C$", 0) = ""))
+            Assert.NotEqual("", app.Window("Dual Hotkey is inactive", 6))
+            Assert.NotEqual("", app.Window("Keystrike is inactive", 4))
+            Assert.False(app.Ended)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FirstRun_CreatesFoldersAndOpensOptionsAndWelcome()
+        Using app As New App()
+            app.Start()
+            Assert.NotEqual("", app.Window("^Alleza-Keystrike Options$"))
+            Assert.NotEqual("", app.Window("^Welcome to Alleza-Keystrike$"))
+            For Each folder In {"HK1", "HK2", "HK3", "PASS"}
+                Assert.True(Directory.Exists(app.Dir & "Hotkey/" & folder))
+            Next
+            For Each folder In {"K1", "K2", "K3", "K4", "K5", "K6", "PASS"}
+                Assert.True(Directory.Exists(app.Dir & "Blade/" & folder))
+            Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DualHotkey_HeldPairStartsItsOwnRow_MissingTargetGivesErrorBox()
+        Using app As New App()
+            Dim first = app.Script("first"), second = app.Script("second")
+            app.Put("Hotkey/HOTON.src", "")
+            app.Hotkey("a", "A", "S", first)
+            app.Hotkey("b", "D", "F", second)
+            app.Hotkey("c", "G", "H", app.Dir & "missing")
+            app.Start()
+            App.Press(300, "d", "f")
+            Assert.True(App.Ran(second))
+            Assert.False(App.Ran(first, 0))
+            Assert.Equal("", app.Window("^Error$", 0))
+            App.Press(300, "g", "h")
+            Assert.NotEqual("", app.Window("^Error$"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Keystrike_AlwaysOn_RowRunsOnlyAfterItsLastKey()
+        Using app As New App()
+            Dim two = app.Script("two"), five = app.Script("five")
+            app.Put("Blade/BLADEON.src", "")
+            app.Keystrike("two", two, "Q", "W")
+            app.Keystrike("five", five, "Z", "X", "C", "V", "B")
+            app.Start()
+            App.Press(800, "q", "w")
+            Assert.True(App.Ran(two))
+            App.Press(800, "z", "x", "c", "v")
+            Assert.False(App.Ran(five, 1))
+            App.Press(800, "z", "x", "c", "v", "b")
+            Assert.True(App.Ran(five))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Keystrike_WrongKeyOrLongPauseStartsOver_MissingTargetGivesErrorBox()
+        Using app As New App()
+            Dim two = app.Script("two")
+            app.Put("Blade/BLADEON.src", "")
+            app.Keystrike("two", two, "Q", "W")
+            app.Keystrike("gone", app.Dir & "missing", "J", "K")
+            app.Start()
+            App.Press(800, "q", "e")
+            App.Press(200, "q")
+            Thread.Sleep(700)
+            App.Press(300, "w")
+            Assert.False(App.Ran(two, 1))
+            App.Press(800, "j", "k")
+            Assert.NotEqual("", app.Window("^Error$"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Password_DualHotkeyRow_OpensPasswordWindowAndRightPasswordStartsTarget()
+        Using app As New App()
+            Dim target = app.Script("target")
+            app.Put("Hotkey/HOTON.src", "")
+            app.Hotkey("locked", "A", "S", target)
+            app.Put("Hotkey/PASS/locked", "secret")
+            app.Start()
+            App.Press(300, "a", "s")
+            Dim window = app.Window("^Password$")
+            Assert.False(App.Ran(target, 0))
+            app.Type(window, "secret")
+            Assert.True(App.Ran(target))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Password_WrongPasswordIsRefusedAndStartsNothing()
+        Using app As New App()
+            Dim target = app.Script("target")
+            app.Put("Hotkey/HOTON.src", "")
+            app.Hotkey("locked", "A", "S", target)
+            app.Put("Hotkey/PASS/locked", "secret")
+            app.Start()
+            App.Press(300, "a", "s")
+            app.Type(app.Window("^Password$"), "guess")
+            Assert.NotEqual("", app.Window("^Wrong password$"))
+            Assert.False(App.Ran(target, 1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Password_KeystrikeRow_RightPasswordStartsTarget()
+        Using app As New App()
+            Dim target = app.Script("target")
+            app.Put("Blade/BLADEON.src", "")
+            app.Keystrike("locked", target, "Q", "W")
+            app.Put("Blade/PASS/locked", "secret")
+            app.Start()
+            App.Press(800, "q", "w")
+            Dim window = app.Window("^Password$")
+            Assert.False(App.Ran(target, 0))
+            app.Type(window, "secret")
+            Assert.True(App.Ran(target))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Tray_ClickOpensOptions_ExitEndsProgram()
+        Using app As New App()
+            Directory.CreateDirectory(app.Dir & "Hotkey")
+            app.Start()
+            Assert.Equal("", app.Window("^Alleza-Keystrike Options$", 0))
+            App.ClickTray(1)
+            Assert.NotEqual("", app.Window("^Alleza-Keystrike Options$"))
+            App.ClickTray(3)
+            App.Xdo("key Up Return")
+            Assert.True(app.Ended)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AltShiftAndAltCtrl_SwitchEachFeatureOn()
+        Using app As New App()
+            Dim pair = app.Script("pair"), sequence = app.Script("sequence")
+            app.Hotkey("pair", "A", "S", pair)
+            app.Keystrike("sequence", sequence, "Q", "W")
+            app.Start()
+            App.ClickTray(1)
+            App.Xdo("windowfocus --sync " & app.Window("^Alleza-Keystrike Options$"))
+            For Each toggle In {({"shift", "Dual Hotkey is Activated", "a", "s", pair}), ({"ctrl", "Keystrike is Activated", "q", "w", sequence})}
+                ' A tap shorter than the 100 ms tick flips at most once; tap until the balloon says on.
+                Assert.True(App.Within(5, Function()
+                                              App.Xdo("keydown alt keydown " & toggle(0) & " sleep 0.06 keyup " & toggle(0) & " keyup alt")
+                                              Return app.Window(toggle(1), 0.3) <> ""
+                                          End Function))
+                App.Press(500, toggle(2), toggle(3))
+                Assert.True(App.Ran(toggle(4)))
+            Next
+        End Using
+    End Sub
+End Class
