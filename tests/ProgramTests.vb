@@ -83,50 +83,24 @@ Public Class ProgramTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub Password_DualHotkeyRow_OpensPasswordWindowAndRightPasswordStartsTarget()
+    <Theory>
+    <InlineData(False, "secret")>
+    <InlineData(False, "guess")>
+    <InlineData(True, "secret")>
+    Public Sub Password_ProtectedRowOpensPasswordWindow_OnlyTheRightOneStartsTarget(keystrike As Boolean, typed As String)
         Using app As New App()
             Dim target = app.Script("target")
-            app.Put("Hotkey/HOTON.src", "")
-            app.Hotkey("locked", "A", "S", target)
-            app.Put("Hotkey/PASS/locked", "secret")
+            Dim folder = If(keystrike, "Blade/", "Hotkey/")
+            app.Put(folder & If(keystrike, "BLADEON.src", "HOTON.src"), "")
+            app.Put(folder & "PASS/locked", "secret")
+            If keystrike Then app.Keystrike("locked", target, "Q", "W") Else app.Hotkey("locked", "A", "S", target)
             app.Start()
-            App.Press(300, "a", "s")
+            If keystrike Then App.Press(800, "q", "w") Else App.Press(300, "a", "s")
             Dim window = app.Window("^Password$")
             Assert.False(App.Ran(target, 0))
-            app.Type(window, "secret")
-            Assert.True(App.Ran(target))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub Password_WrongPasswordIsRefusedAndStartsNothing()
-        Using app As New App()
-            Dim target = app.Script("target")
-            app.Put("Hotkey/HOTON.src", "")
-            app.Hotkey("locked", "A", "S", target)
-            app.Put("Hotkey/PASS/locked", "secret")
-            app.Start()
-            App.Press(300, "a", "s")
-            app.Type(app.Window("^Password$"), "guess")
-            Assert.NotEqual("", app.Window("^Wrong password$"))
-            Assert.False(App.Ran(target, 1))
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub Password_KeystrikeRow_RightPasswordStartsTarget()
-        Using app As New App()
-            Dim target = app.Script("target")
-            app.Put("Blade/BLADEON.src", "")
-            app.Keystrike("locked", target, "Q", "W")
-            app.Put("Blade/PASS/locked", "secret")
-            app.Start()
-            App.Press(800, "q", "w")
-            Dim window = app.Window("^Password$")
-            Assert.False(App.Ran(target, 0))
-            app.Type(window, "secret")
-            Assert.True(App.Ran(target))
+            app.Type(window, typed)
+            Assert.Equal(typed <> "secret", app.Window("^Wrong password$", 1) <> "")
+            Assert.Equal(typed = "secret", App.Ran(target))
         End Using
     End Sub
 
