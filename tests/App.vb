@@ -43,8 +43,13 @@ Public Class App
 
     ''' <summary>A target: an executable script that leaves a .ran file beside itself when it runs.</summary>
     Public Function Script(name As String) As String
-        Dim file = Dir & name & ".sh"
-        Put(name & ".sh", "#!/bin/sh" & vbLf & "echo ran >> " & file & ".ran" & vbLf)
+        Return Target(Dir & name & ".sh")
+    End Function
+
+    ''' <summary>The same target at the given path, with no .ran file yet.</summary>
+    Public Shared Function Target(file As String) As String
+        IO.File.WriteAllText(file, "#!/bin/sh" & vbLf & "echo ran >> " & file & ".ran" & vbLf)
+        IO.File.Delete(file & ".ran")
         Process.Start("chmod", "+x " & file).WaitForExit()
         Return file
     End Function

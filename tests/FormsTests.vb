@@ -6,10 +6,7 @@ Public Class FormsTests
     <Fact>
     Public Sub Options_ListsLoadedRows_MenuPairsFlipBothWays_RowStartsOnlyWhileOn()
         Forms.Clean()
-        Dim target = Forms.Base & "row.sh"
-        Forms.Put("row.sh", "#!/bin/sh" & vbLf & "echo ran >> " & target & ".ran" & vbLf)
-        Process.Start("chmod", "+x " & target).WaitForExit()
-        File.Delete(target & ".ran")
+        Dim target = App.Target(Forms.Base & "row.sh")
         For Each row In {"mail", "notes"}
             Forms.Put("Hotkey\HK1\" & row, If(row = "mail", "A", "N"))
             Forms.Put("Hotkey\HK2\" & row, If(row = "mail", "S", "M"))
