@@ -41,7 +41,7 @@ Partial Class firstof
         Me.Controls.Add(Me.Label1)
         Me.Name = "firstof"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "Welcome to Alleza-Keystrike"
+        Me.Text = "Welcome"
         Me.ResumeLayout(False)
 
     End Sub

@@ -45,7 +45,7 @@ Partial Class opsi
         '
         Me.Notif.ContextMenuStrip = Me.ContextMenuStrip1
         Me.Notif.Icon = CType(resources.GetObject("Notif.Icon"), System.Drawing.Icon)
-        Me.Notif.Text = "Alleza-Keystrike"
+        Me.Notif.Text = "Dual Hotkey and Keystrike"
         '
         'ContextMenuStrip1
         '
@@ -137,7 +137,7 @@ Partial Class opsi
         Me.MainMenuStrip = Me.MenuStrip1
         Me.Name = "opsi"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = "Alleza-Keystrike Options"
+        Me.Text = "Options"
         Me.ContextMenuStrip1.ResumeLayout(False)
         Me.MenuStrip1.ResumeLayout(False)
         Me.MenuStrip1.PerformLayout()

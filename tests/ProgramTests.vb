@@ -19,8 +19,8 @@ Public Class ProgramTests
     Public Sub FirstRun_CreatesFoldersAndOpensOptionsAndWelcome()
         Using app As New App()
             app.Start()
-            Assert.NotEqual("", app.Window("^Alleza-Keystrike Options$"))
-            Assert.NotEqual("", app.Window("^Welcome to Alleza-Keystrike$"))
+            Assert.NotEqual("", app.Window("^Options$"))
+            Assert.NotEqual("", app.Window("^Welcome$"))
             For Each folder In {"HK1", "HK2", "HK3", "PASS"}
                 Assert.True(Directory.Exists(app.Dir & "Hotkey/" & folder))
             Next
@@ -109,9 +109,9 @@ Public Class ProgramTests
         Using app As New App()
             Directory.CreateDirectory(app.Dir & "Hotkey")
             app.Start()
-            Assert.Equal("", app.Window("^Alleza-Keystrike Options$", 0))
+            Assert.Equal("", app.Window("^Options$", 0))
             App.ClickTray(1)
-            Assert.NotEqual("", app.Window("^Alleza-Keystrike Options$"))
+            Assert.NotEqual("", app.Window("^Options$"))
             App.ClickTray(3)
             App.Xdo("key Up Return")
             Assert.True(app.Ended)
@@ -126,7 +126,7 @@ Public Class ProgramTests
             app.Keystrike("sequence", sequence, "Q", "W")
             app.Start()
             App.ClickTray(1)
-            App.Xdo("windowfocus --sync " & app.Window("^Alleza-Keystrike Options$"))
+            App.Xdo("windowfocus --sync " & app.Window("^Options$"))
             For Each toggle In {({"shift", "Dual Hotkey is Activated", "a", "s", pair}), ({"ctrl", "Keystrike is Activated", "q", "w", sequence})}
                 ' A tap shorter than the 100 ms tick flips at most once; tap until the balloon says on.
                 Assert.True(App.Within(5, Function()
