@@ -46,6 +46,11 @@ Public Class star
     Private keyword As String
     Private keynya As Integer
     Private mykey As Integer
+    ''' <summary>
+    ''' The dual hotkey row that Timer3 last acted on while its keys are still down, so a row starts
+    ''' once per press; -1 when none.
+    ''' </summary>
+    Private fired As Integer = -1
 
     ''' <summary>
     ''' BaseDirectory ends with a separator, so folder names are appended directly.
@@ -465,8 +470,9 @@ Public Class star
                 If InStr(core.Items(z), "Alt") Or InStr(score.Items(z), "Alt") Then
                     If (My.Computer.Keyboard.AltKeyDown And (GetAsyncKeyState(keyc(core.Items(z))) Or GetAsyncKeyState(keyc(score.Items(z))))) Then
 
-                        If Not hot Then
-                            If System.IO.File.Exists(how) Or System.IO.Directory.Exists(how) Or InStr(how, "www.") And InStr(how, ".com") Then
+                        If Not hot And fired <> z Then
+                            fired = z
+                            If System.IO.File.Exists(how) Or System.IO.Directory.Exists(how) Or InStr(how, "www.") > 0 And InStr(how, ".com") > 0 Then
                                 ' If a file named after the row exists in Hotkey\PASS, the launch
                                 ' goes through the pass form, which receives that file's text and
                                 ' the target. Otherwise the target starts directly.
@@ -493,17 +499,20 @@ Public Class star
                                 MsgBox("Action cannot be completed because target is not found", MsgBoxStyle.Critical, "Error")
                             End If
                         End If
+                    ElseIf fired = z Then
+                        fired = -1
                     End If
                 Else
 
                     ' Without Alt, both keys must report a nonzero state. This branch leaves
-                    ' Timer3 running after a launch, so a pair still held on the next tick starts
+                    ' Timer3 running after a launch; fired keeps a pair still held from starting
                     ' the target again.
                     If GetAsyncKeyState(keyc(core.Items(z))) And GetAsyncKeyState(keyc(score.Items(z))) Then
 
 
-                        If Not hot Then
-                            If System.IO.File.Exists(how) Or System.IO.Directory.Exists(how) Or InStr(how, "www.") And InStr(how, ".com") Then
+                        If Not hot And fired <> z Then
+                            fired = z
+                            If System.IO.File.Exists(how) Or System.IO.Directory.Exists(how) Or InStr(how, "www.") > 0 And InStr(how, ".com") > 0 Then
                                 pal = App_Path() & "Hotkey\PASS\" & nama.Items(z)
 
 
@@ -524,6 +533,8 @@ Public Class star
                                 MsgBox("Action cannot be completed because target is not found", MsgBoxStyle.Critical, "Error")
                             End If
                         End If
+                    ElseIf fired = z Then
+                        fired = -1
                     End If
 
 
