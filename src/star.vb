@@ -547,12 +547,14 @@ Public Class star
     End Sub
 
     ''' <summary>
-    ''' Uses the default 100 ms interval. Every tick with Alt and Shift both down flips hot again,
-    ''' so holding the pair toggles repeatedly.
+    ''' Uses the default 100 ms interval. Only the tick on which Alt and Shift come down together
+    ''' flips hot, so holding the pair toggles once.
     ''' </summary>
     Private Sub Timer4_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer4.Tick
+        Static held As Boolean
+        Dim down As Boolean = My.Computer.Keyboard.AltKeyDown And GetAsyncKeyState(Keys.ShiftKey)
 
-        If My.Computer.Keyboard.AltKeyDown And GetAsyncKeyState(Keys.ShiftKey) Then
+        If down And Not held Then
             If hot Then
 
 
@@ -573,6 +575,7 @@ Public Class star
             End If
 
         End If
+        held = down
 
 
     End Sub
@@ -1229,14 +1232,16 @@ End Sub
     End Sub
 
     ''' <summary>
-    ''' Alt+Ctrl flips blade unless bladecon locks it. The interval is the default 100 ms, so a held
-    ''' pair toggles again on each tick.
+    ''' Alt+Ctrl flips blade unless bladecon locks it. The interval is the default 100 ms, and only
+    ''' the tick on which the pair comes down flips it, so a held pair toggles once.
     ''' </summary>
     Private Sub launcher_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles detector.Tick
+        Static held As Boolean
+        Dim down As Boolean = My.Computer.Keyboard.AltKeyDown And GetAsyncKeyState(Keys.ControlKey)
 
         If bladecon = False Then
 
-            If My.Computer.Keyboard.AltKeyDown And GetAsyncKeyState(Keys.ControlKey) Then
+            If down And Not held Then
                 If blade = False Then
 
                     blade = True
@@ -1259,6 +1264,7 @@ End Sub
             End If
 
         End If
+        held = down
     End Sub
 
     ''' <summary>

@@ -129,7 +129,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub AltShiftAndAltCtrl_SwitchEachFeatureOn()
+    Public Sub AltShiftAndAltCtrl_HeldSwitchEachFeatureOnOnce()
         Using app As New App()
             Dim pair = app.Script("pair"), sequence = app.Script("sequence")
             app.Hotkey("pair", "A", "S", pair)
@@ -137,12 +137,12 @@ Public Class ProgramTests
             app.Start()
             App.ClickTray(1)
             App.Xdo("windowfocus --sync " & app.Window("^Options$"))
-            For Each toggle In {({"shift", "Dual Hotkey is Activated", "a", "s", pair}), ({"ctrl", "Keystrike is Activated", "q", "w", sequence})}
-                ' A tap shorter than the 100 ms tick flips at most once; tap until the balloon says on.
-                Assert.True(App.Within(5, Function()
-                                              App.Xdo("keydown alt keydown " & toggle(0) & " sleep 0.06 keyup " & toggle(0) & " keyup alt")
-                                              Return app.Window(toggle(1), 0.3) <> ""
-                                          End Function))
+            For Each toggle In {({"shift", "Dual Hotkey is ", "a", "s", pair}), ({"ctrl", "Keystrike is ", "q", "w", sequence})}
+                ' Held over several 100 ms ticks, the pair switches the feature on once, not off again.
+                App.Xdo("keydown alt keydown " & toggle(0))
+                Assert.NotEqual("", app.Window(toggle(1) & "Activated"))
+                Assert.False(App.Within(0.8, Function() app.Window(toggle(1) & "Deactivated", 0) <> ""))
+                App.Xdo("keyup " & toggle(0) & " keyup alt")
                 App.Press(500, toggle(2), toggle(3))
                 Assert.True(App.Ran(toggle(4)))
             Next
