@@ -745,8 +745,8 @@ End Sub
 
     ''' <summary>
     ''' Checks the second key of row keynya. The outer test only passes while some listed key is
-    ''' down. If that key is not the expected one, including the first key still being held, the
-    ''' sequence resets to b1.
+    ''' down. If that key is not the expected one, the sequence resets to b1, unless the key just
+    ''' matched (keyword) is still held.
     ''' </summary>
     Private Sub b2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b2.Tick
         Dim hm As Integer = 0
@@ -767,8 +767,9 @@ End Sub
                 GetAsyncKeyState(Keys.W) Or GetAsyncKeyState(Keys.X) Or GetAsyncKeyState(Keys.Y) Or GetAsyncKeyState(Keys.Z) Or GetAsyncKeyState(Keys.LWin) Or GetAsyncKeyState(Keys.RWin) Or GetAsyncKeyState(Keys.Apps) Or GetAsyncKeyState(94) Or GetAsyncKeyState(Keys.Sleep) Or GetAsyncKeyState(Keys.NumPad0) Or
                 GetAsyncKeyState(Keys.F12) Or GetAsyncKeyState(Keys.F13) Or GetAsyncKeyState(Keys.F14) Or GetAsyncKeyState(Keys.F15) Or GetAsyncKeyState(Keys.F16) Or
                 GetAsyncKeyState(Keys.F1) Or GetAsyncKeyState(Keys.F2) Or GetAsyncKeyState(Keys.F3) Or GetAsyncKeyState(Keys.F4) Or GetAsyncKeyState(Keys.F5) Or GetAsyncKeyState(Keys.F6) Or GetAsyncKeyState(Keys.F7) Or GetAsyncKeyState(Keys.F8) Or GetAsyncKeyState(Keys.F9) Or GetAsyncKeyState(Keys.F10) Or GetAsyncKeyState(Keys.F11) Or GetAsyncKeyState(Keys.F12) Or
-                GetAsyncKeyState(Keys.Up) Or GetAsyncKeyState(Keys.Down) Or GetAsyncKeyState(Keys.Right) Or GetAsyncKeyState(Keys.Left) Or GetAsyncKeyState(Keys.Shift) Or GetAsyncKeyState(Keys.Control) Or GetAsyncKeyState(Keys.End) Or GetAsyncKeyState(Keys.PageUp) Or GetAsyncKeyState(Keys.PageDown) Or GetAsyncKeyState(Keys.End) Or
-                GetAsyncKeyState(Keys.Insert) Or GetAsyncKeyState(Keys.Home) Or GetAsyncKeyState(Keys.Tab) Or GetAsyncKeyState(Keys.LWin) Or GetAsyncKeyState(Keys.RWin) Or GetAsyncKeyState(Keys.Delete) Or GetAsyncKeyState(Keys.CapsLock) Or GetAsyncKeyState(Keys.PrintScreen) Then
+                GetAsyncKeyState(Keys.Up) Or GetAsyncKeyState(Keys.Down) Or GetAsyncKeyState(Keys.Right) Or GetAsyncKeyState(Keys.Left) Or GetAsyncKeyState(Keys.ShiftKey) Or GetAsyncKeyState(Keys.ControlKey) Or GetAsyncKeyState(Keys.End) Or GetAsyncKeyState(Keys.PageUp) Or GetAsyncKeyState(Keys.PageDown) Or GetAsyncKeyState(Keys.End) Or
+                GetAsyncKeyState(Keys.Insert) Or GetAsyncKeyState(Keys.Home) Or GetAsyncKeyState(Keys.Tab) Or GetAsyncKeyState(Keys.LWin) Or GetAsyncKeyState(Keys.RWin) Or GetAsyncKeyState(Keys.Delete) Or GetAsyncKeyState(Keys.CapsLock) Or GetAsyncKeyState(Keys.PrintScreen) Or
+                GetAsyncKeyState(Keys.Escape) Or GetAsyncKeyState(Keys.Enter) Or GetAsyncKeyState(Keys.NumLock) Then
 
                     If k2.Items(keynya) = "Alt" Then
 
@@ -857,7 +858,7 @@ End Sub
 
                             End If
                         End If
-                    Else
+                    ElseIf keyword = "" OrElse GetAsyncKeyState(keyc(keyword)) = 0 Then
 
                         val = 0
                         b1.Enabled = True
@@ -896,8 +897,9 @@ End Sub
                  GetAsyncKeyState(Keys.W) Or GetAsyncKeyState(Keys.X) Or GetAsyncKeyState(Keys.Y) Or GetAsyncKeyState(Keys.Z) Or GetAsyncKeyState(Keys.LWin) Or GetAsyncKeyState(Keys.RWin) Or GetAsyncKeyState(Keys.Apps) Or GetAsyncKeyState(94) Or GetAsyncKeyState(Keys.Sleep) Or GetAsyncKeyState(Keys.NumPad0) Or
                  GetAsyncKeyState(Keys.F12) Or GetAsyncKeyState(Keys.F13) Or GetAsyncKeyState(Keys.F14) Or GetAsyncKeyState(Keys.F15) Or GetAsyncKeyState(Keys.F16) Or
                  GetAsyncKeyState(Keys.F1) Or GetAsyncKeyState(Keys.F2) Or GetAsyncKeyState(Keys.F3) Or GetAsyncKeyState(Keys.F4) Or GetAsyncKeyState(Keys.F5) Or GetAsyncKeyState(Keys.F6) Or GetAsyncKeyState(Keys.F7) Or GetAsyncKeyState(Keys.F8) Or GetAsyncKeyState(Keys.F9) Or GetAsyncKeyState(Keys.F10) Or GetAsyncKeyState(Keys.F11) Or GetAsyncKeyState(Keys.F12) Or
-                 GetAsyncKeyState(Keys.Up) Or GetAsyncKeyState(Keys.Down) Or GetAsyncKeyState(Keys.Right) Or GetAsyncKeyState(Keys.Left) Or GetAsyncKeyState(Keys.Shift) Or GetAsyncKeyState(Keys.Control) Or GetAsyncKeyState(Keys.End) Or GetAsyncKeyState(Keys.PageUp) Or GetAsyncKeyState(Keys.PageDown) Or GetAsyncKeyState(Keys.End) Or
-                 GetAsyncKeyState(Keys.Insert) Or GetAsyncKeyState(Keys.Home) Or GetAsyncKeyState(Keys.Tab) Or GetAsyncKeyState(Keys.LWin) Or GetAsyncKeyState(Keys.RWin) Or GetAsyncKeyState(Keys.Delete) Or GetAsyncKeyState(Keys.CapsLock) Or GetAsyncKeyState(Keys.PrintScreen) Then
+                 GetAsyncKeyState(Keys.Up) Or GetAsyncKeyState(Keys.Down) Or GetAsyncKeyState(Keys.Right) Or GetAsyncKeyState(Keys.Left) Or GetAsyncKeyState(Keys.ShiftKey) Or GetAsyncKeyState(Keys.ControlKey) Or GetAsyncKeyState(Keys.End) Or GetAsyncKeyState(Keys.PageUp) Or GetAsyncKeyState(Keys.PageDown) Or GetAsyncKeyState(Keys.End) Or
+                 GetAsyncKeyState(Keys.Insert) Or GetAsyncKeyState(Keys.Home) Or GetAsyncKeyState(Keys.Tab) Or GetAsyncKeyState(Keys.LWin) Or GetAsyncKeyState(Keys.RWin) Or GetAsyncKeyState(Keys.Delete) Or GetAsyncKeyState(Keys.CapsLock) Or GetAsyncKeyState(Keys.PrintScreen) Or
+                 GetAsyncKeyState(Keys.Escape) Or GetAsyncKeyState(Keys.Enter) Or GetAsyncKeyState(Keys.NumLock) Then
 
                     If (k3.Items(a) = "Alt") Then
 
@@ -991,7 +993,7 @@ End Sub
 
                             End If
                         End If
-                    Else
+                    ElseIf keyword = "" OrElse GetAsyncKeyState(keyc(keyword)) = 0 Then
 
                         val = 0
                         b1.Enabled = True
@@ -1042,8 +1044,9 @@ End Sub
                GetAsyncKeyState(Keys.W) Or GetAsyncKeyState(Keys.X) Or GetAsyncKeyState(Keys.Y) Or GetAsyncKeyState(Keys.Z) Or GetAsyncKeyState(Keys.LWin) Or GetAsyncKeyState(Keys.RWin) Or GetAsyncKeyState(Keys.Apps) Or GetAsyncKeyState(94) Or GetAsyncKeyState(Keys.Sleep) Or GetAsyncKeyState(Keys.NumPad0) Or
                GetAsyncKeyState(Keys.F12) Or GetAsyncKeyState(Keys.F13) Or GetAsyncKeyState(Keys.F14) Or GetAsyncKeyState(Keys.F15) Or GetAsyncKeyState(Keys.F16) Or
                GetAsyncKeyState(Keys.F1) Or GetAsyncKeyState(Keys.F2) Or GetAsyncKeyState(Keys.F3) Or GetAsyncKeyState(Keys.F4) Or GetAsyncKeyState(Keys.F5) Or GetAsyncKeyState(Keys.F6) Or GetAsyncKeyState(Keys.F7) Or GetAsyncKeyState(Keys.F8) Or GetAsyncKeyState(Keys.F9) Or GetAsyncKeyState(Keys.F10) Or GetAsyncKeyState(Keys.F11) Or GetAsyncKeyState(Keys.F12) Or
-               GetAsyncKeyState(Keys.Up) Or GetAsyncKeyState(Keys.Down) Or GetAsyncKeyState(Keys.Right) Or GetAsyncKeyState(Keys.Left) Or GetAsyncKeyState(Keys.Shift) Or GetAsyncKeyState(Keys.Control) Or GetAsyncKeyState(Keys.End) Or GetAsyncKeyState(Keys.PageUp) Or GetAsyncKeyState(Keys.PageDown) Or GetAsyncKeyState(Keys.End) Or
-               GetAsyncKeyState(Keys.Insert) Or GetAsyncKeyState(Keys.Home) Or GetAsyncKeyState(Keys.Tab) Or GetAsyncKeyState(Keys.LWin) Or GetAsyncKeyState(Keys.RWin) Or GetAsyncKeyState(Keys.Delete) Or GetAsyncKeyState(Keys.CapsLock) Or GetAsyncKeyState(Keys.PrintScreen) Then
+               GetAsyncKeyState(Keys.Up) Or GetAsyncKeyState(Keys.Down) Or GetAsyncKeyState(Keys.Right) Or GetAsyncKeyState(Keys.Left) Or GetAsyncKeyState(Keys.ShiftKey) Or GetAsyncKeyState(Keys.ControlKey) Or GetAsyncKeyState(Keys.End) Or GetAsyncKeyState(Keys.PageUp) Or GetAsyncKeyState(Keys.PageDown) Or GetAsyncKeyState(Keys.End) Or
+               GetAsyncKeyState(Keys.Insert) Or GetAsyncKeyState(Keys.Home) Or GetAsyncKeyState(Keys.Tab) Or GetAsyncKeyState(Keys.LWin) Or GetAsyncKeyState(Keys.RWin) Or GetAsyncKeyState(Keys.Delete) Or GetAsyncKeyState(Keys.CapsLock) Or GetAsyncKeyState(Keys.PrintScreen) Or
+               GetAsyncKeyState(Keys.Escape) Or GetAsyncKeyState(Keys.Enter) Or GetAsyncKeyState(Keys.NumLock) Then
 
                     If k4.Items(a) = "Alt" Then
 
@@ -1122,7 +1125,7 @@ End Sub
                                 End If
                             End If
                         End If
-                    Else
+                    ElseIf keyword = "" OrElse GetAsyncKeyState(keyc(keyword)) = 0 Then
 
                         val = 0
                         b1.Enabled = True
@@ -1162,8 +1165,9 @@ End Sub
                GetAsyncKeyState(Keys.W) Or GetAsyncKeyState(Keys.X) Or GetAsyncKeyState(Keys.Y) Or GetAsyncKeyState(Keys.Z) Or GetAsyncKeyState(Keys.LWin) Or GetAsyncKeyState(Keys.RWin) Or GetAsyncKeyState(Keys.Apps) Or GetAsyncKeyState(94) Or GetAsyncKeyState(Keys.Sleep) Or GetAsyncKeyState(Keys.NumPad0) Or
                GetAsyncKeyState(Keys.F12) Or GetAsyncKeyState(Keys.F13) Or GetAsyncKeyState(Keys.F14) Or GetAsyncKeyState(Keys.F15) Or GetAsyncKeyState(Keys.F16) Or
                GetAsyncKeyState(Keys.F1) Or GetAsyncKeyState(Keys.F2) Or GetAsyncKeyState(Keys.F3) Or GetAsyncKeyState(Keys.F4) Or GetAsyncKeyState(Keys.F5) Or GetAsyncKeyState(Keys.F6) Or GetAsyncKeyState(Keys.F7) Or GetAsyncKeyState(Keys.F8) Or GetAsyncKeyState(Keys.F9) Or GetAsyncKeyState(Keys.F10) Or GetAsyncKeyState(Keys.F11) Or GetAsyncKeyState(Keys.F12) Or
-               GetAsyncKeyState(Keys.Up) Or GetAsyncKeyState(Keys.Down) Or GetAsyncKeyState(Keys.Right) Or GetAsyncKeyState(Keys.Left) Or GetAsyncKeyState(Keys.Shift) Or GetAsyncKeyState(Keys.Control) Or GetAsyncKeyState(Keys.End) Or GetAsyncKeyState(Keys.PageUp) Or GetAsyncKeyState(Keys.PageDown) Or GetAsyncKeyState(Keys.End) Or
-               GetAsyncKeyState(Keys.Insert) Or GetAsyncKeyState(Keys.Home) Or GetAsyncKeyState(Keys.Tab) Or GetAsyncKeyState(Keys.LWin) Or GetAsyncKeyState(Keys.RWin) Or GetAsyncKeyState(Keys.Delete) Or GetAsyncKeyState(Keys.CapsLock) Or GetAsyncKeyState(Keys.PrintScreen) Then
+               GetAsyncKeyState(Keys.Up) Or GetAsyncKeyState(Keys.Down) Or GetAsyncKeyState(Keys.Right) Or GetAsyncKeyState(Keys.Left) Or GetAsyncKeyState(Keys.ShiftKey) Or GetAsyncKeyState(Keys.ControlKey) Or GetAsyncKeyState(Keys.End) Or GetAsyncKeyState(Keys.PageUp) Or GetAsyncKeyState(Keys.PageDown) Or GetAsyncKeyState(Keys.End) Or
+               GetAsyncKeyState(Keys.Insert) Or GetAsyncKeyState(Keys.Home) Or GetAsyncKeyState(Keys.Tab) Or GetAsyncKeyState(Keys.LWin) Or GetAsyncKeyState(Keys.RWin) Or GetAsyncKeyState(Keys.Delete) Or GetAsyncKeyState(Keys.CapsLock) Or GetAsyncKeyState(Keys.PrintScreen) Or
+               GetAsyncKeyState(Keys.Escape) Or GetAsyncKeyState(Keys.Enter) Or GetAsyncKeyState(Keys.NumLock) Then
                     If k5.Items(a) = "Alt" Then
                         If My.Computer.Keyboard.AltKeyDown Then
 
@@ -1213,7 +1217,7 @@ End Sub
                             End If
 
                         End If
-                    Else
+                    ElseIf keyword = "" OrElse GetAsyncKeyState(keyc(keyword)) = 0 Then
 
                         val = 0
                         b1.Enabled = True

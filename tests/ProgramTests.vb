@@ -59,12 +59,16 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub Keystrike_AlwaysOn_RowRunsOnlyAfterItsLastKey()
+    Public Sub Keystrike_AlwaysOn_RowRunsOnlyAfterItsLastKey_KeysLetGoInTurnMatch()
         Using app As New App()
             Dim two = app.Script("two"), five = app.Script("five")
             app.Put("Blade/BLADEON.src", "")
             app.Keystrike("two", two, "Q", "W")
             app.Keystrike("five", five, "Z", "X", "C", "V", "B")
+            Dim alone = {"Shift", "Ctrl", "Enter"}
+            For i = 0 To 2
+                app.Keystrike(alone(i), app.Script(alone(i)), CStr(i + 1), alone(i))
+            Next
             app.Start()
             App.Press(800, "q", "w")
             Assert.True(App.Ran(two))
@@ -72,6 +76,12 @@ Public Class ProgramTests
             Assert.False(App.Ran(five, 1))
             App.Press(800, "z", "x", "c", "v", "b")
             Assert.True(App.Ran(five))
+            ' Keys pressed one after another, each let go before the next.
+            For i = 0 To 2
+                Dim key = {"shift", "ctrl", "Return"}(i)
+                App.Xdo("keydown " & (i + 1) & " sleep 0.3 keyup " & (i + 1) & " sleep 0.1 keydown " & key & " sleep 0.3 keyup " & key)
+                Assert.True(App.Ran(app.Dir & alone(i) & ".sh"))
+            Next
         End Using
     End Sub
 
