@@ -367,7 +367,7 @@ Public Class star
     ''' Load runs before Timer1 reads the flag files, so hot and blade still hold their start values
     ''' here. Timer1 does not rewrite these menu texts afterwards.
     ''' </summary>
-    Private Sub Form3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub star_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         val = 0
         hot = True
         If hot = True Then
@@ -1239,7 +1239,7 @@ End Sub
     ''' Alt+Ctrl flips blade unless bladecon locks it. The interval is the default 100 ms, and only
     ''' the tick on which the pair comes down flips it, so a held pair toggles once.
     ''' </summary>
-    Private Sub launcher_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles detector.Tick
+    Private Sub detector_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles detector.Tick
         Static held As Boolean
         Dim down As Boolean = My.Computer.Keyboard.AltKeyDown And GetAsyncKeyState(Keys.ControlKey)
 
