@@ -32,7 +32,7 @@ Public Class star
     ''' Set when Hotkey\HOTON.src exists. Timer5 disables the dual hotkey menu items while it is
     ''' True.
     ''' </summary>
-    Private blon As Boolean
+    Private hoton As Boolean
     ''' <summary>
     ''' Sequence step: 0 is idle, and 1 to 4 count the keys matched so far for row keynya. Each b
     ''' timer only advances when val is one less than its own number.
@@ -222,13 +222,13 @@ Public Class star
         If Not System.IO.File.Exists(App_Path() & "Hotkey\HOTON.src") Then
 
             Timer4.Enabled = True
-            blon = False
+            hoton = False
             hot = True
         Else
 
             Timer4.Enabled = False
             Timer3.Enabled = True
-            blon = True
+            hoton = True
             hot = False
         End If
 
@@ -585,11 +585,11 @@ Public Class star
     End Sub
 
     ''' <summary>
-    ''' Runs every 1 ms, keeping the dual hotkey menu items disabled while blon is True.
+    ''' Runs every 1 ms, keeping the dual hotkey menu items disabled while hoton is True.
     ''' </summary>
     Private Sub Timer5_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer5.Tick
 
-        If blon Then
+        If hoton Then
             opsi.ActivateDeactiveToolStripMenuItem.Enabled = False
             opsi.ToolStripMenuItem2.Enabled = False
         Else
@@ -629,10 +629,10 @@ Public Class star
     End Sub
 
     ''' <summary>
-    ''' One-shot, 4 s after Load, by which time Timer1 has set blon and hot.
+    ''' One-shot, 4 s after Load, by which time Timer1 has set hoton and hot.
     ''' </summary>
     Private Sub Timer7_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer7.Tick
-        If Not blon Then
+        If Not hoton Then
             If hot Then
                 opsi.Notif.ShowBalloonTip(1000, "Dual Hotkey Is InActive", "Dual Hotkey is inactive. Activate by press SHIFT + ALT or through menu", ToolTipIcon.Info)
             ElseIf Not hot Then
