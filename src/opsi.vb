@@ -4,11 +4,11 @@
 Public Class opsi
 
     ''' <summary>
-    ''' Dual Hotkey > Activate/Deactivate and the tray item flip hot; star.Timer6 then sets the
+    ''' Dual Hotkey > Activate/Deactivate and the tray item flip hotoff; star.Timer6 then sets the
     ''' texts, the balloon tip and Timer3.
     ''' </summary>
     Private Sub ActivateDeactiveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActivateDeactiveToolStripMenuItem.Click, ToolStripMenuItem2.Click
-        star.hot = Not star.hot
+        star.hotoff = Not star.hotoff
         star.Timer6.Enabled = True
     End Sub
 

@@ -7,10 +7,10 @@ Imports System.Collections.ObjectModel
 ''' </summary>
 Public Class star
     ''' <summary>
-    ''' True means the dual hotkeys are off. Timer3 only launches while hot is False, and Timer4 and
-    ''' the tray menu flip it.
+    ''' True means the dual hotkeys are off. Timer3 only launches while hotoff is False, and Timer4
+    ''' and the tray menu flip it.
     ''' </summary>
-    Public hot As Boolean
+    Public hotoff As Boolean
     Public pas As Boolean
     ''' <summary>
     ''' True means the key sequences are on. While bladecon is False, Timer10 keeps b1 running
@@ -217,19 +217,19 @@ Public Class star
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
         Me.Hide()
-        ' Without HOTON.src the dual hotkeys start off (hot = True), and Timer4 polls Alt+Shift to
-        ' toggle them. With the file they are always on and Timer4 stays stopped.
+        ' Without HOTON.src the dual hotkeys start off (hotoff = True), and Timer4 polls Alt+Shift
+        ' to toggle them. With the file they are always on and Timer4 stays stopped.
         If Not System.IO.File.Exists(App_Path() & "Hotkey\HOTON.src") Then
 
             Timer4.Enabled = True
             hoton = False
-            hot = True
+            hotoff = True
         Else
 
             Timer4.Enabled = False
             Timer3.Enabled = True
             hoton = True
-            hot = False
+            hotoff = False
         End If
 
         ' With BLADEON.src the Alt+Ctrl detector stays stopped, bladecon locks the menu and b1
@@ -364,13 +364,13 @@ Public Class star
     End Sub
 
     ''' <summary>
-    ''' Load runs before Timer1 reads the flag files, so hot and blade still hold their start values
-    ''' here. Timer1 does not rewrite these menu texts afterwards.
+    ''' Load runs before Timer1 reads the flag files, so hotoff and blade still hold their start
+    ''' values here. Timer1 does not rewrite these menu texts afterwards.
     ''' </summary>
     Private Sub star_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         val = 0
-        hot = True
-        If hot = True Then
+        hotoff = True
+        If hotoff = True Then
             opsi.ActivateDeactiveToolStripMenuItem.Text = "Activate"
             opsi.ToolStripMenuItem2.Text = "Activate Dual Hotkey"
         Else
@@ -470,7 +470,7 @@ Public Class star
                 If InStr(core.Items(z), "Alt") Or InStr(score.Items(z), "Alt") Then
                     If (My.Computer.Keyboard.AltKeyDown And (GetAsyncKeyState(keyc(core.Items(z))) Or GetAsyncKeyState(keyc(score.Items(z))))) Then
 
-                        If Not hot And fired <> z Then
+                        If Not hotoff And fired <> z Then
                             fired = z
                             If System.IO.File.Exists(how) Or System.IO.Directory.Exists(how) Or InStr(how, "www.") > 0 And InStr(how, ".com") > 0 Then
                                 ' If a file named after the row exists in Hotkey\PASS, the launch
@@ -510,7 +510,7 @@ Public Class star
                     If GetAsyncKeyState(keyc(core.Items(z))) And GetAsyncKeyState(keyc(score.Items(z))) Then
 
 
-                        If Not hot And fired <> z Then
+                        If Not hotoff And fired <> z Then
                             fired = z
                             If System.IO.File.Exists(how) Or System.IO.Directory.Exists(how) Or InStr(how, "www.") > 0 And InStr(how, ".com") > 0 Then
                                 pal = App_Path() & "Hotkey\PASS\" & nama.Items(z)
@@ -548,17 +548,17 @@ Public Class star
 
     ''' <summary>
     ''' Uses the default 100 ms interval. Only the tick on which Alt and Shift come down together
-    ''' flips hot, so holding the pair toggles once.
+    ''' flips hotoff, so holding the pair toggles once.
     ''' </summary>
     Private Sub Timer4_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer4.Tick
         Static held As Boolean
         Dim down As Boolean = My.Computer.Keyboard.AltKeyDown And GetAsyncKeyState(Keys.ShiftKey)
 
         If down And Not held Then
-            If hot Then
+            If hotoff Then
 
 
-                hot = False
+                hotoff = False
                 opsi.ActivateDeactiveToolStripMenuItem.Text = "Deactivate"
                 opsi.ToolStripMenuItem2.Text = "Deactivate Dual Hotkey"
                 opsi.Notif.ShowBalloonTip(1000, "Active", "Dual Hotkey is Activated", ToolTipIcon.Info)
@@ -566,7 +566,7 @@ Public Class star
 
             Else
 
-                hot = True
+                hotoff = True
                 opsi.ActivateDeactiveToolStripMenuItem.Text = "Activate"
                 opsi.ToolStripMenuItem2.Text = "Activate Dual Hotkey"
                 opsi.Notif.ShowBalloonTip(1000, "Deactive", "Dual Hotkey is Deactivated", ToolTipIcon.Info)
@@ -601,11 +601,11 @@ Public Class star
     End Sub
 
     ''' <summary>
-    ''' One-shot: applies the current hot value to the menu, the balloon tip and Timer3.
+    ''' One-shot: applies the current hotoff value to the menu, the balloon tip and Timer3.
     ''' </summary>
     Private Sub Timer6_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer6.Tick
 
-        If hot Then
+        If hotoff Then
             opsi.ActivateDeactiveToolStripMenuItem.Text = "Activate"
             opsi.Notif.ShowBalloonTip(1000, "Deactive", "Dual Hotkey is Deactivated", ToolTipIcon.Info)
             opsi.ToolStripMenuItem2.Text = "Activate Dual Hotkey"
@@ -629,13 +629,13 @@ Public Class star
     End Sub
 
     ''' <summary>
-    ''' One-shot, 4 s after Load, by which time Timer1 has set hoton and hot.
+    ''' One-shot, 4 s after Load, by which time Timer1 has set hoton and hotoff.
     ''' </summary>
     Private Sub Timer7_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer7.Tick
         If Not hoton Then
-            If hot Then
+            If hotoff Then
                 opsi.Notif.ShowBalloonTip(1000, "Dual Hotkey Is InActive", "Dual Hotkey is inactive. Activate by press SHIFT + ALT or through menu", ToolTipIcon.Info)
-            ElseIf Not hot Then
+            ElseIf Not hotoff Then
                 opsi.Notif.ShowBalloonTip(1000, "Dual Hotkey Is Active", "Dual Hotkey is Active. Your shortcut which assigned in Alleza-Keystrike can now be used", ToolTipIcon.Info)
             End If
 
