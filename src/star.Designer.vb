@@ -28,8 +28,8 @@ Partial Class star
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
-        Me.core = New System.Windows.Forms.ListBox()
-        Me.score = New System.Windows.Forms.ListBox()
+        Me.hk1 = New System.Windows.Forms.ListBox()
+        Me.hk2 = New System.Windows.Forms.ListBox()
         Me.aksi = New System.Windows.Forms.ListBox()
         Me.nama = New System.Windows.Forms.ListBox()
         Me.Timer2 = New System.Windows.Forms.Timer(Me.components)
@@ -99,23 +99,23 @@ Partial Class star
         Me.Label3.Text = "info @ mail.example " & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & " www.appsite.example"
         Me.Label3.TextAlign = System.Drawing.ContentAlignment.TopCenter
         '
-        'core
+        'hk1
         '
-        Me.core.FormattingEnabled = True
-        Me.core.Location = New System.Drawing.Point(300, 29)
-        Me.core.Name = "core"
-        Me.core.Size = New System.Drawing.Size(39, 30)
-        Me.core.TabIndex = 4
-        Me.core.Visible = False
+        Me.hk1.FormattingEnabled = True
+        Me.hk1.Location = New System.Drawing.Point(300, 29)
+        Me.hk1.Name = "hk1"
+        Me.hk1.Size = New System.Drawing.Size(39, 30)
+        Me.hk1.TabIndex = 4
+        Me.hk1.Visible = False
         '
-        'score
+        'hk2
         '
-        Me.score.FormattingEnabled = True
-        Me.score.Location = New System.Drawing.Point(345, 29)
-        Me.score.Name = "score"
-        Me.score.Size = New System.Drawing.Size(36, 30)
-        Me.score.TabIndex = 5
-        Me.score.Visible = False
+        Me.hk2.FormattingEnabled = True
+        Me.hk2.Location = New System.Drawing.Point(345, 29)
+        Me.hk2.Name = "hk2"
+        Me.hk2.Size = New System.Drawing.Size(36, 30)
+        Me.hk2.TabIndex = 5
+        Me.hk2.Visible = False
         '
         'aksi
         '
@@ -290,8 +290,8 @@ Partial Class star
         Me.Controls.Add(Me.k1)
         Me.Controls.Add(Me.nama)
         Me.Controls.Add(Me.aksi)
-        Me.Controls.Add(Me.score)
-        Me.Controls.Add(Me.core)
+        Me.Controls.Add(Me.hk2)
+        Me.Controls.Add(Me.hk1)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.Label1)
@@ -310,8 +310,8 @@ Partial Class star
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents core As System.Windows.Forms.ListBox
-    Friend WithEvents score As System.Windows.Forms.ListBox
+    Friend WithEvents hk1 As System.Windows.Forms.ListBox
+    Friend WithEvents hk2 As System.Windows.Forms.ListBox
     Friend WithEvents aksi As System.Windows.Forms.ListBox
     Friend WithEvents nama As System.Windows.Forms.ListBox
     Friend WithEvents Timer2 As System.Windows.Forms.Timer

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Collections.ObjectModel
 ''' <summary>
-''' Hidden startup form that does all the polling: dual hotkeys through Timer3 over core, score,
+''' Hidden startup form that does all the polling: dual hotkeys through Timer3 over hk1, hk2,
 ''' aksi and nama, and key sequences through b1 to b5 over k1 to k5, aks and namas. The ListBoxes
 ''' hold the loaded configuration, one entry per row, and the lists line up by row index.
 ''' </summary>
@@ -59,7 +59,7 @@ Public Class star
         Return AppDomain.CurrentDomain.BaseDirectory
     End Function
     ''' <summary>
-    ''' Row i of core, score and aksi is the whole text of the i-th file in HK1, HK2 and HK3, and
+    ''' Row i of hk1, hk2 and aksi is the whole text of the i-th file in HK1, HK2 and HK3, and
     ''' nama gets the HK1 file name. All loops count by HK1's files, so HK2 and HK3 must hold at
     ''' least as many files or the read goes out of range.
     ''' </summary>
@@ -71,25 +71,25 @@ Public Class star
         file3 = My.Computer.FileSystem.GetFiles(App_Path() & "Hotkey\HK3")
 
         Dim x As Integer = 0
-        ' When HK1 is empty only core is cleared; score, aksi and nama keep earlier rows, and
-        ' Timer3 bounds its scan by core.
-        core.Items.Clear()
+        ' When HK1 is empty only hk1 is cleared; hk2, aksi and nama keep earlier rows, and
+        ' Timer3 bounds its scan by hk1.
+        hk1.Items.Clear()
 
         If file.Count > 0 Then
             Dim baca As StreamReader
             Do
                 baca = New StreamReader(file(x))
-                core.Items.Add(baca.ReadToEnd)
+                hk1.Items.Add(baca.ReadToEnd)
                 baca.Close()
                 x += 1
             Loop Until x >= file.Count
 
             Dim baca2 As StreamReader
-            score.Items.Clear()
+            hk2.Items.Clear()
             x = 0
             Do
                 baca2 = New StreamReader(file2(x))
-                score.Items.Add(baca2.ReadToEnd)
+                hk2.Items.Add(baca2.ReadToEnd)
                 baca2.Close()
                 x += 1
             Loop Until x >= file.Count
@@ -455,20 +455,20 @@ Public Class star
     End Sub
 
     ''' <summary>
-    ''' Every 200 ms, checks each dual hotkey row. score, aksi and nama must have at least as many
-    ''' rows as core.
+    ''' Every 200 ms, checks each dual hotkey row. hk2, aksi and nama must have at least as many
+    ''' rows as hk1.
     ''' </summary>
     Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
         Dim z As Integer = 0
         Dim how As String
-        Dim a As Integer = core.Items.Count - 1
+        Dim a As Integer = hk1.Items.Count - 1
 
-        If core.Items.Count > 0 Then
+        If hk1.Items.Count > 0 Then
             Do
                 how = aksi.Items(z)
                 ' A row with "Alt" in either key needs Alt down plus either of the two keys.
-                If InStr(core.Items(z), "Alt") Or InStr(score.Items(z), "Alt") Then
-                    If (My.Computer.Keyboard.AltKeyDown And (GetAsyncKeyState(keyc(core.Items(z))) Or GetAsyncKeyState(keyc(score.Items(z))))) Then
+                If InStr(hk1.Items(z), "Alt") Or InStr(hk2.Items(z), "Alt") Then
+                    If (My.Computer.Keyboard.AltKeyDown And (GetAsyncKeyState(keyc(hk1.Items(z))) Or GetAsyncKeyState(keyc(hk2.Items(z))))) Then
 
                         If Not hotoff And fired <> z Then
                             fired = z
@@ -507,7 +507,7 @@ Public Class star
                     ' Without Alt, both keys must report a nonzero state. This branch leaves
                     ' Timer3 running after a launch; fired keeps a pair still held from starting
                     ' the target again.
-                    If GetAsyncKeyState(keyc(core.Items(z))) And GetAsyncKeyState(keyc(score.Items(z))) Then
+                    If GetAsyncKeyState(keyc(hk1.Items(z))) And GetAsyncKeyState(keyc(hk2.Items(z))) Then
 
 
                         If Not hotoff And fired <> z Then
@@ -580,7 +580,7 @@ Public Class star
 
     End Sub
 
-    Private Sub score_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles score.SelectedIndexChanged
+    Private Sub hk2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles hk2.SelectedIndexChanged
 
     End Sub
 
