@@ -460,19 +460,19 @@ Public Class star
     ''' </summary>
     Private Sub Timer3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer3.Tick
         Dim z As Integer = 0
-        Dim how As String
+        Dim target As String
         Dim a As Integer = hk1.Items.Count - 1
 
         If hk1.Items.Count > 0 Then
             Do
-                how = aksi.Items(z)
+                target = aksi.Items(z)
                 ' A row with "Alt" in either key needs Alt down plus either of the two keys.
                 If InStr(hk1.Items(z), "Alt") Or InStr(hk2.Items(z), "Alt") Then
                     If (My.Computer.Keyboard.AltKeyDown And (GetAsyncKeyState(keyc(hk1.Items(z))) Or GetAsyncKeyState(keyc(hk2.Items(z))))) Then
 
                         If Not hotoff And fired <> z Then
                             fired = z
-                            If System.IO.File.Exists(how) Or System.IO.Directory.Exists(how) Or InStr(how, "www.") > 0 And InStr(how, ".com") > 0 Then
+                            If System.IO.File.Exists(target) Or System.IO.Directory.Exists(target) Or InStr(target, "www.") > 0 And InStr(target, ".com") > 0 Then
                                 ' If a file named after the row exists in Hotkey\PASS, the launch
                                 ' goes through the pass form, which receives that file's text and
                                 ' the target. Otherwise the target starts directly.
@@ -483,7 +483,7 @@ Public Class star
                                 aspam1.Enabled = True
                                 Timer3.Enabled = False
                                 If Not System.IO.File.Exists(pal) Then
-                                    System.Diagnostics.Process.Start(how)
+                                    System.Diagnostics.Process.Start(target)
                                 Else
 
                                     Dim base As StreamReader
@@ -512,12 +512,12 @@ Public Class star
 
                         If Not hotoff And fired <> z Then
                             fired = z
-                            If System.IO.File.Exists(how) Or System.IO.Directory.Exists(how) Or InStr(how, "www.") > 0 And InStr(how, ".com") > 0 Then
+                            If System.IO.File.Exists(target) Or System.IO.Directory.Exists(target) Or InStr(target, "www.") > 0 And InStr(target, ".com") > 0 Then
                                 pal = App_Path() & "Hotkey\PASS\" & nama.Items(z)
 
 
                                 If Not System.IO.File.Exists(pal) Then
-                                    System.Diagnostics.Process.Start(how)
+                                    System.Diagnostics.Process.Start(target)
                                 Else
 
                                     Dim base As StreamReader
