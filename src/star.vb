@@ -34,17 +34,17 @@ Public Class star
     ''' </summary>
     Private hoton As Boolean
     ''' <summary>
-    ''' Sequence step: 0 is idle, and 1 to 4 count the keys matched so far for row keynya. Each b
+    ''' Sequence step: 0 is idle, and 1 to 4 count the keys matched so far in row. Each b
     ''' timer only advances when val is one less than its own number.
     ''' </summary>
     Private val As Integer
     Private mypath As String
     ''' <summary>
-    ''' keyword holds the name of the last matched key. keynya holds the row index into k1 to k5,
+    ''' keyword holds the name of the last matched key. row holds the index into k1 to k5,
     ''' aks and namas, and b1 fixes it for the whole sequence.
     ''' </summary>
     Private keyword As String
-    Private keynya As Integer
+    Private row As Integer
     Private mykey As Integer
     ''' <summary>
     ''' The dual hotkey row that Timer3 last acted on while its keys are still down, so a row starts
@@ -662,7 +662,7 @@ Public Class star
 
     ''' <summary>
     ''' Every 80 ms, looks for the first key of any sequence. The lowest matching row wins, because
-    ''' later rows are skipped once val is 1, and its index in keynya drives b2 to b5.
+    ''' later rows are skipped once val is 1, and its index in row drives b2 to b5.
     ''' </summary>
     Private Sub b1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b1.Tick
 
@@ -682,7 +682,7 @@ Public Class star
                             b4.Enabled = False
                             b5.Enabled = False
                             keyword = "Alt"
-                            keynya = a
+                            row = a
                             ' Switching separ off and on restarts its 500 ms countdown. The next
                             ' key must come before it fires, or separ_Tick returns to idle.
                             separ.Enabled = False
@@ -702,7 +702,7 @@ Public Class star
                         b4.Enabled = False
                         b5.Enabled = False
                         keyword = k1.Items(a)
-                        keynya = a
+                        row = a
                         separ.Enabled = False
                         separ.Enabled = True
 
@@ -744,13 +744,13 @@ Sub launchers(ByVal path As String)
 End Sub
 
     ''' <summary>
-    ''' Checks the second key of row keynya. The outer test only passes while some listed key is
+    ''' Checks the second key of row. The outer test only passes while some listed key is
     ''' down. If that key is not the expected one, the sequence resets to b1, unless the key just
     ''' matched (keyword) is still held.
     ''' </summary>
     Private Sub b2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b2.Tick
         Dim hm As Integer = 0
-        Dim a As Integer = keynya
+        Dim a As Integer = row
         If k2.Items.Count > 0 Then
             Do
                 ' Alt itself is not in this list, so an "Alt" step is only seen while another
@@ -771,14 +771,14 @@ End Sub
                 GetAsyncKeyState(Keys.Insert) Or GetAsyncKeyState(Keys.Home) Or GetAsyncKeyState(Keys.Tab) Or GetAsyncKeyState(Keys.LWin) Or GetAsyncKeyState(Keys.RWin) Or GetAsyncKeyState(Keys.Delete) Or GetAsyncKeyState(Keys.CapsLock) Or GetAsyncKeyState(Keys.PrintScreen) Or
                 GetAsyncKeyState(Keys.Escape) Or GetAsyncKeyState(Keys.Enter) Or GetAsyncKeyState(Keys.NumLock) Then
 
-                    If k2.Items(keynya) = "Alt" Then
+                    If k2.Items(row) = "Alt" Then
 
                         If My.Computer.Keyboard.AltKeyDown Then
                             If val = 1 Then
 
                                 ' "Null" in the next column ends the sequence here and launches
                                 ' the row's target; otherwise the sequence moves on to b3.
-                                If k3.Items(keynya) = "Null" Then
+                                If k3.Items(row) = "Null" Then
 
 
                                     res()
@@ -821,7 +821,7 @@ End Sub
 
                         If val = 1 Then
 
-                            If k3.Items(keynya) = "Null" Then
+                            If k3.Items(row) = "Null" Then
 
                                 res()
 
@@ -829,7 +829,7 @@ End Sub
                                 val = 0
                                 b1.Enabled = True
 
-                                Dim pal As String = App_Path() & "Blade\PASS\" & namas.Items(keynya)
+                                Dim pal As String = App_Path() & "Blade\PASS\" & namas.Items(row)
                                 If System.IO.File.Exists(pal) Then
                                     pass.path = aks.Items(a)
                                     Dim huz As StreamReader
@@ -839,7 +839,7 @@ End Sub
                                     pass.Show()
                                 Else
 
-                                    launchers(aks.Items(keynya))
+                                    launchers(aks.Items(row))
 
                                 End If
 
@@ -867,7 +867,7 @@ End Sub
 
                     End If
                 End If
-                ' hm only counts passes; every pass tests the same row keynya.
+                ' hm only counts passes; every pass tests the same row.
                 hm = hm + 1
             Loop Until hm >= k1.Items.Count
 
@@ -881,7 +881,7 @@ End Sub
     ''' </summary>
     Private Sub b3_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b3.Tick
         Dim hm As Integer = 0
-        Dim a As Integer = keynya
+        Dim a As Integer = row
 
         If k3.Items.Count > 0 Then
             Do
@@ -1028,7 +1028,7 @@ End Sub
     ''' </summary>
     Private Sub b4_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b4.Tick
         Dim hm As Integer = 0
-        Dim a As Integer = keynya
+        Dim a As Integer = row
 
         If k4.Items.Count > 0 Then
             Do
@@ -1149,7 +1149,7 @@ End Sub
     ''' </summary>
     Private Sub b5_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles b5.Tick
         Dim hm As Integer = 0
-        Dim a As Integer = keynya
+        Dim a As Integer = row
 
         If k5.Items.Count > 0 Then
             Do
